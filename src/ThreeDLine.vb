@@ -20,6 +20,7 @@ Friend Class ThreeDLine
     '		Default constructor.
     Public Sub New()
         MyBase.New
+        InitializeComponent()
         'set DoubleBuffered style 
         Me.SetStyle(ControlStyles.DoubleBuffer Or ControlStyles.SupportsTransparentBackColor Or ControlStyles.AllPaintingInWmPaint Or ControlStyles.ResizeRedraw, True)
         UpdateStyles()
