@@ -81,6 +81,7 @@ Friend Class ThreeDLine
         Dim size As SizeF = g.MeasureString(Text, fnt, Width)
         ' draw the header text.
         g.DrawString(Text, fnt, brush, 0, 0, format)
+        brush.Dispose()
         ' if the text width plus spacing is less than the width then
         If (size.Width + Spacing) < Width Then
             ' Draw the line according to the spacing and text width.

@@ -150,10 +150,10 @@ Public Class WizardTemplate
             Return m_lStartItem
         End Get
         Set(ByVal Value As Integer)
-            ' Clamped to the range 0..Pages.Count. With 3 pages, 5 becomes 3 and -2 becomes 0.
+            ' Clamped to the range 0..Pages.Count - 1. With 3 pages, 5 becomes 2 and -2 becomes 0.
             m_lStartItem = Value
             If m_lStartItem >= Pages.Count Then
-                m_lStartItem = Pages.Count
+                m_lStartItem = Pages.Count - 1
             End If
             If m_lStartItem < 0 Then
                 m_lStartItem = 0
@@ -226,12 +226,12 @@ Public Class WizardTemplate
 
 
     ''' <summary>
-    ''' An index outside 0..Pages.Count throws, but the exception is caught here, so the current
+    ''' An index outside 0..Pages.Count - 1 throws, but the exception is caught here, so the current
     ''' page stays as it was and the caller sees no error.
     ''' </summary>
     Sub GotoPage(ByVal Index As Integer)
         Try
-            If Index < 0 Or Index > Pages.Count Then
+            If Index < 0 Or Index > Pages.Count - 1 Then
                 Throw New System.Exception("No panel with that index exists!")
             End If
             m_lCurrentItem = Index
@@ -276,7 +276,7 @@ Public Class WizardTemplate
                     End If
 
                     If Me.btnNext.Enabled Then
-                        Me.btnNext.Enabled = m_lCurrentItem <= Pages.Count
+                        Me.btnNext.Enabled = m_lCurrentItem < Pages.Count - 1
                     End If
                 Else
                     Me.btnFinish.Enabled = False
@@ -294,6 +294,7 @@ Public Class WizardTemplate
     End Sub
 
     Protected Overrides Sub OnControlAdded(ByVal e As System.Windows.Forms.ControlEventArgs)
+        MyBase.OnControlAdded(e)
         Try
             DisplayCurrentPage()
             Invalidate()
@@ -303,6 +304,7 @@ Public Class WizardTemplate
     End Sub
 
     Protected Overrides Sub OnControlRemoved(ByVal e As System.Windows.Forms.ControlEventArgs)
+        MyBase.OnControlRemoved(e)
         ' If the removed page was the current one, the wizard steps back one page, but not below
         ' 0.
         If e.Control.GetType Is GetType(WizardPage) Then
@@ -327,6 +329,7 @@ Public Class WizardTemplate
     End Sub
 
     Protected Overrides Sub OnGotFocus(ByVal e As System.EventArgs)
+        MyBase.OnGotFocus(e)
         ' Focus is passed to the shown page so its controls take keyboard input.
         If Not SelectedPane Is Nothing Then
             SelectedPane.Focus()
@@ -337,6 +340,7 @@ Public Class WizardTemplate
     ''' Layout starts from StartItemIndex, so the wizard first opens on that page.
     ''' </summary>
     Protected Overrides Sub InitLayout()
+        MyBase.InitLayout()
         m_lCurrentItem = StartItemIndex
         DisplayCurrentPage()
         CheckState()

@@ -113,8 +113,8 @@ Public Class WizardTests
             wizard.GotoPage(-1)
             Assert.Same(pages(2), wizard.CurrentPage)
             wizard.StartItemIndex = 5
-            Assert.Equal(3, wizard.StartItemIndex)
-            Assert.Null(wizard.CurrentPage)
+            Assert.Equal(2, wizard.StartItemIndex)
+            Assert.Same(pages(2), wizard.CurrentPage)
             wizard.StartItemIndex = -2
             Assert.Equal(0, wizard.StartItemIndex)
             Assert.True(pages(0).Visible)
