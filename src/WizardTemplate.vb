@@ -270,9 +270,9 @@ Public Class WizardTemplate
                     Me.btnCancel.Enabled = SelectedPane.HasCancelButton
 
                     If m_lStartItem > 0 Then
-                        Me.btnPrevious.Enabled = m_lCurrentItem > m_lStartItem And CType(SelectedPane, WizardPage).HasPreviousButton
+                        Me.btnPrevious.Enabled = m_lCurrentItem > m_lStartItem And SelectedPane.HasPreviousButton
                     Else
-                        Me.btnPrevious.Enabled = m_lCurrentItem > 0 And CType(SelectedPane, WizardPage).HasPreviousButton
+                        Me.btnPrevious.Enabled = m_lCurrentItem > 0 And SelectedPane.HasPreviousButton
                     End If
 
                     If Me.btnNext.Enabled Then
@@ -367,7 +367,7 @@ Public Class WizardTemplate
             RaiseEvent OnMoveNext(Pages.Item(m_lCurrentItem))
             Invalidate()
         Else
-            m_lCurrentItem = CType(Pages.Count - 1, Integer)
+            m_lCurrentItem = Pages.Count - 1
             Invalidate()
         End If
     End Sub
@@ -446,14 +446,14 @@ Public Class WizardTemplate
                     ' below only when the current page is interior.
                     If o.PageStyle = PageStyle.eWPS_Exterior Then
                         Me.Headerpanel.Visible = False
-                        CType(o, Control).Location = New System.Drawing.Point(0, 0)
-                        CType(o, Control).Size = New System.Drawing.Size(Me.Width, Me.Height - Me.ButtonPanel.Height)
-                        CType(o, Control).BringToFront()
+                        o.Location = New System.Drawing.Point(0, 0)
+                        o.Size = New System.Drawing.Size(Me.Width, Me.Height - Me.ButtonPanel.Height)
+                        o.BringToFront()
                     Else
-                        CType(o, Control).Location = New System.Drawing.Point(0, Me.Headerpanel.Height)
-                        CType(o, Control).Size = New System.Drawing.Size(Me.Width, Me.Height - (Me.Headerpanel.Height + Me.ButtonPanel.Height))
+                        o.Location = New System.Drawing.Point(0, Me.Headerpanel.Height)
+                        o.Size = New System.Drawing.Size(Me.Width, Me.Height - (Me.Headerpanel.Height + Me.ButtonPanel.Height))
                     End If
-                    CType(o, Control).Visible = (m_lCurrentItem = Pages.IndexOf(o))
+                    o.Visible = (m_lCurrentItem = Pages.IndexOf(o))
                 Next
 
                 If Not CurrentPage Is Nothing Then
