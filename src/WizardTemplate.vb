@@ -434,7 +434,7 @@ Public Class WizardTemplate
     ''' size, a 56-high header and a 40-high button panel, an interior page sits at (0,56) sized
     ''' 472x160 and an exterior page at (0,0) sized 472x216.
     ''' </summary>
-    Friend Function DisplayCurrentPage()
+    Friend Sub DisplayCurrentPage()
         Dim p As WizardPage
         Try
 
@@ -475,7 +475,7 @@ Public Class WizardTemplate
 
         End Try
 
-    End Function
+    End Sub
 
     Friend Function InternalItemCount() As Integer
 
