@@ -374,13 +374,10 @@ Public Class WizardTemplate
 
     Private Sub btnPrevious_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrevious.Click
         ' Below the first page the index is set back to 0 with no redisplay.
-        m_lCurrentItem += -1
+        m_lCurrentItem -= 1
         If m_lCurrentItem < 0 Then
             m_lCurrentItem = 0
         Else
-            If m_lCurrentItem < 0 Then
-                m_lCurrentItem = 0
-            End If
             CheckState()
             DisplayCurrentPage()
             Invalidate()
