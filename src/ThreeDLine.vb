@@ -74,9 +74,7 @@ Friend Class ThreeDLine
         Dim g As Graphics = e.Graphics
         Dim fnt As Font = Font
         Dim brush As Brush = New SolidBrush(ForeColor)
-        Dim r As RectangleF
         Dim format As StringFormat = StringFormat.GenericTypographic
-        r = New RectangleF(0, 0, Width, Height)
         ' first measure the text
         Dim size As SizeF = g.MeasureString(Text, fnt, Width)
         ' draw the header text.
